@@ -39,6 +39,9 @@ Public Class ComPort
                 .DataBits = 8
                 .StopBits = 1
             End With
+            ' ClosePort detaches the DataReceived handler: attach it again, and only once.
+            RemoveHandler Serial_Port.DataReceived, AddressOf Me.Serial_Port_DataReceived
+            AddHandler Serial_Port.DataReceived, AddressOf Me.Serial_Port_DataReceived
             Serial_Port.Open()
             bSuccess = True
         Catch ex As Exception

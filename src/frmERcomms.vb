@@ -3,7 +3,7 @@
 ''' result is appended to the log.
 ''' </summary>
 Public Class frmERcomms
-    Private objComPort As New ComPort
+    Friend objComPort As New ComPort
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpen.Click
         ' A bad baud rate reaches OpenPort as 0, which SerialPort refuses with ComPort's message box.

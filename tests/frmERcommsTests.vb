@@ -73,6 +73,15 @@ Public Class frmERcommsTests
         AssertLastLog(strLog)
     End Sub
 
+    <Fact>
+    Public Sub Receive_StillGetsTheReplyAfterClosePortAndOpenAgain()
+        frm.objComPort.ClosePort()
+        frm.btnOpen.PerformClick()
+        RegisterWrites("02 31 10 03 00")
+        frm.btnReceive.PerformClick()
+        AssertLastLog("Receive: ACK 02 31 10 03 00")
+    End Sub
+
     <Theory>
     <InlineData("10 06", "Wait ACK: ACK")>
     <InlineData("10 06 31", "Wait ACK: ACK")>
