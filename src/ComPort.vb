@@ -108,10 +108,10 @@ Public Class ComPort
                 'copy byte array data to the receive queue
                 For i As Integer = 0 To intTotalByteToRead - 1
 
-                    irear = irear Mod MAX_DATA
-
-                    bytReceiveData(irear) = bytTemp(i)
-                    irear += 1
+                    ' The slot is written before irear moves past it, so the reader never sees
+                    ' it early.
+                    bytReceiveData(irear Mod MAX_DATA) = bytTemp(i)
+                    irear = irear Mod MAX_DATA + 1
                 Next
             End If
 
