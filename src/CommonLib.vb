@@ -4,11 +4,11 @@ Module CommonLib
     ''' Framing bytes used by ComPort. Replies end with DLE ETX plus one trailing byte, and
     ''' handshakes are DLE followed by ACK or NAK.
     ''' </summary>
-    Public Const STX As Byte = &H2S
-    Public Const ETX As Byte = &H3S
+    Public Const STX As Byte = &H2
+    Public Const ETX As Byte = &H3
     Public Const ACK As Byte = &H6
-    Public Const LF As Byte = &HAS
-    Public Const CR As Byte = &HDS
+    Public Const LF As Byte = &HA
+    Public Const CR As Byte = &HD
     Public Const DLE As Byte = &H10
     '-------------------------------------------------------------------------------------------
     Public Const NAK As Byte = &H15            'reserved for checksum failure
