@@ -263,10 +263,7 @@ Module ERfile
     End Class
 
     Class S_EJ
-        ''' <summary>
-        ''' Uses 32 bytes, the value of MAX_EJ_DESC, rather than MAX_DESC.
-        ''' </summary>
-        Public DESCRIPTOR(32 - 1) As Byte
+        Public DESCRIPTOR(MAX_EJ_DESC - 1) As Byte
         Public STATUS1 As Byte
         Public STATUS2 As Byte
         Public STATUS3 As Byte
