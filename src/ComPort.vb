@@ -37,7 +37,7 @@ Public Class ComPort
                 .BaudRate = intBaudRate
                 .Parity = Parity.None
                 .DataBits = 8
-                .StopBits = 1
+                .StopBits = StopBits.One
             End With
             ' ClosePort detaches the DataReceived handler: attach it again, and only once.
             RemoveHandler Serial_Port.DataReceived, AddressOf Me.Serial_Port_DataReceived
